@@ -215,7 +215,7 @@ ErrHandler_:
         ' nothing runs.
         If server_chk(S_IP) = False Then Exit Sub
 
-        DataGridView1.DataSource = ""
+        DataGridView1.DataSource = Nothing
 
         ' exel_f only chooses which button shows the busy label.
         If exel_f = True Then
