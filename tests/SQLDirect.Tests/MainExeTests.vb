@@ -15,6 +15,7 @@ Public Class MainExeTests
     <Fact>
     Public Sub Writes_the_result_as_shift_jis_csv()
         Dim fm As New Fm_main()
+        ' The grid sizes its columns only once it has a window, as on a form that is shown.
         Dim handle As IntPtr = fm.DataGridView1.Handle
         Dim csv As String = Run(fm, "127.0.0.1,sa,sa,jobtest,pass",
             "CREATE TEMP TABLE t (id INTEGER, 名前 TEXT, memo TEXT);" & vbCrLf &
