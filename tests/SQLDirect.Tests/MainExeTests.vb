@@ -15,8 +15,6 @@ Public Class MainExeTests
     <Fact>
     Public Sub Writes_the_result_as_shift_jis_csv()
         Dim fm As New Fm_main()
-        ' The grid sizes its columns only once it has a window, as on a form that is shown.
-        Dim handle As IntPtr = fm.DataGridView1.Handle
         Dim csv As String = Run(fm, "127.0.0.1,sa,sa,jobtest,pass",
             "CREATE TEMP TABLE t (id INTEGER, 名前 TEXT, memo TEXT);" & vbCrLf &
             "INSERT INTO t VALUES (1, '日本語', 'a,b'), (2, '""引用""', ' lead'), (3, 'trail ', NULL);" & vbCrLf &
@@ -24,7 +22,7 @@ Public Class MainExeTests
         Dim expected As String = "id,名前,memo" & vbCrLf &
             "1,日本語,""a,b""" & vbCrLf &
             "2,""""""引用"""""","" lead""" & vbCrLf &
-            "3,""trail "","  & vbCrLf
+            "3,""trail ""," & vbCrLf
         Assert.Equal(Encoding.GetEncoding("Shift_JIS").GetBytes(expected), File.ReadAllBytes(csv))
     End Sub
 
