@@ -283,6 +283,7 @@ ErrHandler_:
         Exit Sub
 
 ErrHandler_:
+        MsgBox(Err.Description)
         On Error Resume Next
 
         Button4.Font = New Font("Arial", 10, FontStyle.Regular)

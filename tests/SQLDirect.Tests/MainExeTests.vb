@@ -29,7 +29,11 @@ Public Class MainExeTests
     <Fact>
     Public Sub Rejected_sql_or_refused_connection_writes_no_csv()
         Dim fm As New Fm_main()
+        ' Closes the server's message that main_exe shows for the rejected SQL.
+        Dim closer As New Timer With {.Interval = 500, .Enabled = True}
+        AddHandler closer.Tick, Sub() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal)?.Close()
         Dim csv As String = Run(fm, "127.0.0.1,sa,sa,jobtest,pass", "SELECT * FROM no_such_table")
+        closer.Dispose()
         Assert.False(File.Exists(csv))
         Assert.Equal("実行", fm.Button4.Text)
 
