@@ -54,7 +54,7 @@ err:
         If System.IO.File.Exists(MD_INI) = False Then
             Exit Sub
         End If
-        Dim sr As New System.IO.StreamReader(MD_INI, System.Text.Encoding.Default)
+        Dim sr As New System.IO.StreamReader(MD_INI, System.Text.Encoding.GetEncoding(932))
         For i = 0 To 20
             INI_D(i) = sr.ReadLine
         Next
