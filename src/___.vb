@@ -89,6 +89,9 @@ Module 暗号化
         Exit Sub
 err:
         On Error Resume Next
+        cryptostream.Close()
+        fsEncrypted.Close()
+        fsInput.Close()
         Debug.Print("Error! EncryptFile")
 
     End Sub
@@ -110,9 +113,11 @@ err:
         '読み込みデータ取得用のストリームを設定
         Dim stRead As New System.Security.Cryptography.CryptoStream(stIn, desdecrypt, CryptoStreamMode.Read)
 
-        MAIN.menu_dcdata = (New System.IO.StreamReader(stRead)).ReadToEnd()
-
-        stIn.Close()
+        Try
+            MAIN.menu_dcdata = (New System.IO.StreamReader(stRead)).ReadToEnd()
+        Finally
+            stIn.Close()
+        End Try
 
     End Sub
 
