@@ -9,10 +9,8 @@ Module Excel_EX
         'EXCELのプロセスを得る
         Excel_Process = System.Diagnostics.Process.GetProcessesByName("Excel")
 
-        Dim name1 As String = f_name
-
         'タイトルバーに関連ファイル名のあるプロセスを取得
-        Dim title1 As String = "Microsoft Excel - " + name1
+        Dim title1 As String = "Microsoft Excel - " + f_name
         For Each p In Excel_Process
             ' Prefix match on the window title; only the first matching window is activated.
             If p.MainWindowTitle.StartsWith(title1) Then

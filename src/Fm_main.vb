@@ -18,7 +18,6 @@ Public Class Fm_main
         menu_path1 = "c:\" & p.ProcessName & "_aux.dat"
 
         S_CHK()
-        Dim ver = My.Application.Info.Version
         Me.Text = "Quick_SQL Ver.  " & My.Application.Info.Version.ToString
 
         DataGridView1.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText
@@ -445,9 +444,6 @@ ErrHandler:
 
     Function excelb_openchk()
 
-        Dim p As Process
-        p = Process.GetCurrentProcess
-
         excelb_openchk = False
 
         If System.IO.File.Exists(csv_fn) Then
@@ -474,10 +470,6 @@ ErrHandler:
         ' Needs the grid bound to a DataTable. Any other source raises, and the user sees the
         ' file-open message below.
         dt = DataGridView1.DataSource
-
-
-        Dim p As Process
-        p = Process.GetCurrentProcess
 
         Dim c As Integer
         Dim sw As StreamWriter
@@ -620,13 +612,6 @@ ErrHandler:
 
         Dim ps() As Process = Process.GetProcessesByName("Excel")
         Dim p As Process
-
-
-        Dim title As String
-        Dim fnm As String
-        fnm = "AAA.xls"
-
-        title = "Microsoft Excel - " & fnm
 
         For Each p In ps
             ' Brings forward the first Excel process found. When none is running, nothing happens.

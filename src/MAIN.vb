@@ -68,8 +68,7 @@ Module MAIN
 
     Sub S_CHK() 'サーバー状況チェック
         On Error Resume Next
-        Dim query As New ManagementObjectSearcher()
-        query = New ManagementObjectSearcher("select * from Win32_PingStatus where address = '" & Replace(Replace(S_IP, "\", "\\"), "'", "\'") & "'")
+        Dim query As New ManagementObjectSearcher("select * from Win32_PingStatus where address = '" & Replace(Replace(S_IP, "\", "\\"), "'", "\'") & "'")
         Dim wmiReturn As ManagementObjectCollection = query.Get
 
         Dim obj As ManagementObject
