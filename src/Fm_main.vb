@@ -331,7 +331,7 @@ ErrHandler:
         Debug.Print("Error! Button6")
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_csvout.Click
+    Private Sub B_csvout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_csvout.Click
         On Error GoTo ErrHandler
 
         Call csv_save_main(2, True)
@@ -341,7 +341,7 @@ ErrHandler:
 ErrHandler:
         On Error Resume Next
 
-        Debug.Print("Error! Button5")
+        Debug.Print("Error! B_csvout")
     End Sub
 
     ''' <summary>
